@@ -16,6 +16,7 @@ Namespace ASP
 <System.Runtime.CompilerServices.CompilerGlobalScope()>
 Public Class billing_billingsearch_aspx
     Inherits Global.BL_BillingHome
+    Implements System.Web.SessionState.IRequiresSessionState
 
     ''' <summary>
     ''' These three are shared across every request in the application domain and set once, by the
@@ -356,7 +357,8 @@ Public Class billing_billingsearch_aspx
         ctrl.TemplateControl = Me
         ctrl.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf Me.__BuildControl__control2))
         ctrl.ID = "Updatepanel_Master1"
-        CType(ctrl, IAttributeAccessor).SetAttribute("style", "width:100%;")
+        ' Mono's UpdatePanel has no IAttributeAccessor: set the style only where the panel takes attributes.
+        TryCast(CObj(ctrl), IAttributeAccessor)?.SetAttribute("style", "width:100%;")
         Return ctrl
     End Function
 
@@ -1019,7 +1021,8 @@ Public Class billing_billingsearch_aspx
         ctrl.TemplateControl = Me
         ctrl.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf Me.__BuildControl__control10))
         ctrl.ID = "UpdatePanel2"
-        CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 100%;height: 100%;")
+        ' Mono's UpdatePanel has no IAttributeAccessor: set the style only where the panel takes attributes.
+        TryCast(CObj(ctrl), IAttributeAccessor)?.SetAttribute("style", "width: 100%;height: 100%;")
         Me.__BuildControl__control64(ctrl.Triggers)
         Return ctrl
     End Function

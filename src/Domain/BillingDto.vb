@@ -1,0 +1,7 @@
+Namespace Cylaza.Mediware.CAS.Domain
+    ''' <summary>
+    ''' A bill. The bill search page only creates one.
+    ''' </summary>
+    Public Class BillingDto
+    End Class
+End Namespace
