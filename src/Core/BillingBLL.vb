@@ -27,7 +27,8 @@ Namespace Cylaza.Mediware.CAS.Core
         End Function
 
         ''' <summary>
-        ''' "Y" where a lab sample of the bill of that hospital has been collected, else "N".
+        ''' "Y" where a lab sample of the bill of that hospital has been collected, else "N". The page passes the
+        ''' last four empty, and they do not narrow the look-up.
         ''' </summary>
         Public Function CheckSampleCollectedStatus(ByVal bmcSlno As String, ByVal mhCode As String, ByVal labCode As String,
                                                    ByVal sampleNo As String, ByVal testCode As String, ByVal userCode As String) As String
