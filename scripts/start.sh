@@ -8,7 +8,7 @@ PORT=${PORT:-8080}
 FASTCGI_PORT=${FASTCGI_PORT:-9000}
 bash scripts/install.sh
 
-pg_ctlcluster 15 main start 2>/dev/null || pg_ctlcluster 15 main status >/dev/null 2>&1
+pg_ctlcluster 15 main start >/dev/null 2>&1 || pg_ctlcluster 15 main status >/dev/null 2>&1
 psql_admin() { su postgres -c "psql -qtA -c \"$1\""; }
 [ "$(psql_admin "select 1 from pg_roles where rolname = 'his'")" = 1 ] || psql_admin "create role his login password 'his'"
 [ "$(psql_admin "select 1 from pg_database where datname = 'his'")" = 1 ] || psql_admin "create database his owner his"
