@@ -90,7 +90,9 @@ Public Class BL_BillingHome
                 Exit Sub
             Else
                 If objGenFun.ConvertToDate(txtFDate.Value, FDate, "dd/MM/yyyy") = False Then
-                    FDate = FDate
+                    objGenFun.RunScript(Me, "ShowError('Warning','Please select a valid from date');", False)
+                    txtFDate.Focus()
+                    Exit Sub
                 End If
             End If
 
@@ -233,6 +235,10 @@ Public Class BL_BillingHome
 
         Catch ex As Exception
 
+            grdBillSearch.DataSource = New DataTable
+            grdBillSearch.DataBind()
+            DivRightSummary.InnerHtml = ""
+            objGenFun.RunScript(Me, "ShowError('Error','The bills could not be loaded.');", False)
             objGenFun.AddToLogFile("Method : " + System.Reflection.MethodBase.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
     End Sub
