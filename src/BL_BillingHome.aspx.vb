@@ -291,7 +291,7 @@ Public Class BL_BillingHome
         GetData()
     End Sub
 
-    Protected Sub rptBillSearch_PageIndexChanging(sender As Object, e As GridViewPageEventArgs) Handles grdBillSearch.PageIndexChanging
+    Protected Sub grdBillSearch_PageIndexChanging(sender As Object, e As GridViewPageEventArgs) Handles grdBillSearch.PageIndexChanging
         grdBillSearch.PageIndex = e.NewPageIndex
         GetData()
     End Sub
