@@ -122,7 +122,7 @@ Public Class BL_BillingHome
             strSQLQuery += " and  BILLMAST.MH_CODE ='" & Session("HoCode") & "' and BILLMAST.ou_code = '" & Session("OutletCode") & "' "
 
             strSQLQuery += "and BILLMAST.BMD_DATE " & _
-"between TO_DATE ('" & CDate(FDate).ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture) & " 00:00:00',  'dd/MM/yyyy hh24:mi:ss')  And TO_DATE ('" & CDate(Tdate).ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture) & " 23:59:59',  'dd/MM/yyyy hh24:mi:ss')  "
+"between TO_DATE ('" & FDate.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture) & " 00:00:00',  'dd/MM/yyyy hh24:mi:ss')  And TO_DATE ('" & Tdate.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture) & " 23:59:59',  'dd/MM/yyyy hh24:mi:ss')  "
 
             If Not (txtBillno.Value.Trim.Length = 0) And Not (txtBillno.Value = "0") Then
                 txtBillno.Value = txtBillno.Value.PadLeft(6, "0"c)
@@ -136,9 +136,9 @@ Public Class BL_BillingHome
             End If
 
             If ddlBill.SelectedValue.Trim <> Nothing Then
-                If Not (ddlBill.SelectedValue.Trim.ToString.Trim.Length = 0) And Not (ddlBill.SelectedValue.Trim.ToString = "") Then
+                If Not (ddlBill.SelectedValue.Trim.Length = 0) And Not (ddlBill.SelectedValue.Trim = "") Then
                     If Not (ddlBill.SelectedValue = "A") Then
-                        strSQLQuery += " and BILLMAST.BMC_CACR ='" & ddlBill.SelectedValue.ToString.Replace("'", "''") & "'  "
+                        strSQLQuery += " and BILLMAST.BMC_CACR ='" & ddlBill.SelectedValue.Replace("'", "''") & "'  "
                     End If
                 End If
             End If
@@ -177,7 +177,7 @@ Public Class BL_BillingHome
                 strSQLQuery += "and PRC_MHCODE ='" & IIf(Session("HoCode") <> Nothing, Session("HoCode"), "") & "'"
             End If
             strSQLQuery += "and PRD_DATE " & _
-"between TO_DATE ('" & CDate(FDate).ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture) & " 00:00:00',  'dd/MM/yyyy hh24:mi:ss')  And TO_DATE ('" & CDate(Tdate).ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture) & " 23:59:59',  'dd/MM/yyyy hh24:mi:ss')  "
+"between TO_DATE ('" & FDate.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture) & " 00:00:00',  'dd/MM/yyyy hh24:mi:ss')  And TO_DATE ('" & Tdate.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture) & " 23:59:59',  'dd/MM/yyyy hh24:mi:ss')  "
 
             dtPending = objBill.RetrieveAsDt(strSQLQuery, "all")
 
